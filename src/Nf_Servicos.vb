@@ -1595,7 +1595,7 @@ bloco_arquivo:
             formatador.SetHashAlgorithm("SHA1")
             bytesValor = formatador.CreateSignature(hashValor)
 
-            gerarHash = Convert.ToBase64String(bytesValor)
+            gerarHash = System.Convert.ToBase64String(bytesValor)
 
         Else
 

@@ -9,7 +9,7 @@ Imports System.Web.Services.Protocols
 Imports System.Xml.Serialization
 
 
-Namespace PrefeituraVitoria_ES
+Namespace PrefeituraVilaVelha_ES
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.9037.0"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _

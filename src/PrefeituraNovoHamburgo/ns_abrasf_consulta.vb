@@ -8,7 +8,7 @@ Imports System.Web.Services
 Imports System.Web.Services.Protocols
 Imports System.Xml.Serialization
 
-Namespace PrefeituraDranevia
+Namespace PrefeituraNovoHamburgo
     
     ''' <summary>
     ''' Carries the text reply of one ConsultaSituacaoLoteRPS call to its completed handler.

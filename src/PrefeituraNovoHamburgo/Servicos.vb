@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 
-Namespace PrefeituraDranevia
+Namespace PrefeituraNovoHamburgo
     
     ''' <summary>
     ''' SOAP client for the invoice web service; every operation takes one XML string and returns
@@ -52,7 +52,7 @@ Namespace PrefeituraDranevia
             MyBase.New
             ' The address comes from application settings. Assigning it through the shadowing Url
             ' property applies the credentials rule there as well.
-            Me.Url = Global.PelsaRa.My.MySettings.Default.PelsaRa_PrefeituraDranevia_Servicos
+            Me.Url = Global.PelsaRa.My.MySettings.Default.PelsaRa_PrefeituraNovoHamburgo_Servicos
             ' Default credentials are turned on automatically only for a local address, meaning
             ' localhost on port 1024 or above.
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
