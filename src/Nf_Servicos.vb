@@ -1057,14 +1057,25 @@ bloco_Joinville:
         Try
 
             xmlServicoGerador = New XmlDocument
-            xmlServicoGerador.Load(stringXml)
+            xmlServicoGerador.LoadXml(stringXml)
 
+            Dim strCnpj = xmlServicoGerador.GetElementsByTagName("Cnpj")(0).InnerText
+            Dim strInscricao = xmlServicoGerador.GetElementsByTagName("InscricaoMunicipal")(0).InnerText
+            Dim strProtocolo = xmlServicoGerador.GetElementsByTagName("Protocolo")(0).InnerText
 
             If BoolProducao Then
                 ServicoProducao.ClientCertificates.Add(ClasseXML.x509Cert)
+                objServidor = ServicoProducao.ConsultarLoteRps(New PrefeituraJoinville.Prestador With {.CpfCnpj = New PrefeituraJoinville.CpfCnpj With {.Cnpj = strCnpj}, .InscricaoMunicipal = strInscricao}, strProtocolo)
             Else
                 ServicoHomologacao.ClientCertificates.Add(ClasseXML.x509Cert)
+                objServidor = ServicoHomologacao.ConsultarLoteRps(New PrefeituraJoinville_Testes.Prestador With {.CpfCnpj = New PrefeituraJoinville_Testes.CpfCnpj With {.Cnpj = strCnpj}, .InscricaoMunicipal = strInscricao}, strProtocolo)
             End If
+
+            Dim x As New System.Xml.Serialization.XmlSerializer(objServidor.GetType)
+            Dim mem As New System.IO.StringWriter
+            x.Serialize(mem, objServidor)
+
+            XmlRetorno = mem.ToString
 
         Catch ex As Exception
 
@@ -1563,7 +1574,173 @@ bloco_arquivo:
 
     End Function
 
+    ''' <summary>
+    ''' Cancels the first NFS-e (the first Numero under InfNfse) of xmlRecibo, the XML that
+    ''' ConsultaLote returned, with the same XmlRetorno and RetornoErro contract as ConsultaLote.
+    ''' xmlConsultaLoteEllas is the internal file: EMISSOR gives the city, the environment and the
+    ''' emitter. The request is always signed, so a certificate is always selected.
+    ''' </summary>
     Public Function CancelarNFSE(ByVal xmlRecibo As String, ByVal xmlConsultaLoteEllas As String, ByRef XmlRetorno As String, ByRef RetornoErro As String, Optional MostraMensagens As Boolean = False, Optional ByRef CerDigitalSubject As String = "", Optional MostrarTodosCertificados As Boolean = False) As Boolean Implements Interface_Nf_Servicos.CancelarNFSE
+
+        Dim xmlDocumentEllas As New XmlDocument
+
+        Dim vCaminhoArquivoRetorno As String = ""
+
+        If Not XmlRetorno = "" Then vCaminhoArquivoRetorno = XmlRetorno
+
+        xmlDocumentEllas.Load(xmlConsultaLoteEllas)
+
+        Dim xmlEmissorEllas As XmlNode = xmlDocumentEllas("PELSARA")("EMISSOR")
+
+        Dim intCodCidade = CLng(xmlEmissorEllas("CODIGO_CIDADE").InnerText)
+
+        Dim BoolProducao As Boolean = CBool(xmlEmissorEllas("AMBIENTE_PRODUCAO").InnerText)
+
+        Select Case intCodCidade
+            Case 2611606, 3205200, 3518800, 3524402, 3525904, 3543303, 3547809, 3548500, 3548708, 3549904, 4118204, 4208203, 4209102, 4313409
+
+            Case Else
+                RetornoErro = "Não existe Cancelamento definido para a cidade de código: " & intCodCidade
+                If MostraMensagens Then MsgBox(RetornoErro, MsgBoxStyle.Critical, "Código de cidade não encontrado.")
+                Return False
+        End Select
+
+        ClasseXML.x509Cert = ClasseXML.SelecionarCertificado(CerDigitalSubject, RetornoErro, MostrarTodosCertificados)
+        If ClasseXML.x509Cert Is Nothing Then
+            If MostraMensagens Then MsgBox(RetornoErro, MsgBoxStyle.Critical, "Erro selecionando Certificado Digital")
+            Return False
+        End If
+
+        Dim docRecibo As New XmlDocument
+        docRecibo.LoadXml(xmlRecibo)
+        Dim numeroNfse = docRecibo.SelectSingleNode("//*[local-name()='InfNfse']/*[local-name()='Numero']").InnerText
+
+        Dim stringXml As String = ""
+        Dim objClasseXML As New ClasseXML
+        If Not objClasseXML.AssinaXML(LayoutsNfe.XmlCancelarNfse(numeroNfse, xmlEmissorEllas, intCodCidade), stringXml, RetornoErro, "InfPedidoCancelamento", "Pedido", "", "", intCodCidade) Then
+            If MostraMensagens Then MsgBox(RetornoErro, MsgBoxStyle.Critical, "Não foi possível assinar o XML")
+            Return False
+        End If
+
+        ' One Try serves every service: the error handling is the same for all of them.
+        Try
+
+            Select Case intCodCidade
+
+                Case 2611606
+
+                    Dim objNfse As New Nfse_v01
+                    objNfse.ClientCertificates.Add(ClasseXML.x509Cert)
+                    XmlRetorno = objNfse.CancelarNfse(stringXml)
+
+                Case 3205200
+
+                    Dim objCancelamento As New PrefeituraVilaVelha_ES.Abrasf23
+                    objCancelamento.ClientCertificates.Add(ClasseXML.x509Cert)
+                    XmlRetorno = objCancelamento.cancelarNfse(stringXml)
+
+                Case 3524402
+
+                    Dim wsDranevia As New PrefeituraDranevia.NfseWSService
+                    wsDranevia.ClientCertificates.Add(ClasseXML.x509Cert)
+                    XmlRetorno = wsDranevia.CancelarNfse(Cabecalho_Dranevia(), stringXml)
+
+                Case 3549904
+
+                    Dim wsSaoJose As New NotaJoseense.NotaFiscalSoap
+                    wsSaoJose.ClientCertificates.Add(ClasseXML.x509Cert)
+                    XmlRetorno = wsSaoJose.CancelarNfseV3(Cabecalho_SaoJoseDosCampos(), stringXml)
+
+                Case 4208203
+
+                    If BoolProducao Then
+                        XmlRetorno = New PublicaBr_Itajai.ServicesService().CancelarNfse(stringXml)
+                    Else
+                        XmlRetorno = New PublicaBr_ItajaiTestes.ServicesService().CancelarNfse(stringXml)
+                    End If
+
+                Case 4209102
+
+                    Dim xmlPedido As New XmlDocument
+                    xmlPedido.LoadXml(stringXml)
+                    Dim objServidor As Object
+
+                    If BoolProducao Then
+                        Dim ServicoProducao As New PelsaRa.PrefeituraJoinville.Servicos
+                        ServicoProducao.ClientCertificates.Add(ClasseXML.x509Cert)
+                        objServidor = ServicoProducao.CancelarNfse(xmlPedido("Pedido"))
+                    Else
+                        Dim ServicoHomologacao As New PelsaRa.PrefeituraJoinville_Testes.Servicos
+                        ServicoHomologacao.ClientCertificates.Add(ClasseXML.x509Cert)
+                        objServidor = ServicoHomologacao.CancelarNfse(xmlPedido("Pedido"))
+                    End If
+
+                    Dim x As New System.Xml.Serialization.XmlSerializer(objServidor.GetType)
+                    Dim mem As New System.IO.StringWriter
+                    x.Serialize(mem, objServidor)
+                    XmlRetorno = mem.ToString
+
+                Case 4313409
+
+                    ' The homologation clients derive from the production ones.
+                    Dim objABRAPI As PrefeituraNovoHamburgo.Servicos = If(BoolProducao, New PrefeituraNovoHamburgo.Servicos, New IssNetOnLineAbrasf_Ws_Servicos.Servicos)
+                    objABRAPI.ClientCertificates.Add(ClasseXML.x509Cert)
+                    XmlRetorno = objABRAPI.CancelarNfse(stringXml)
+
+                Case Else
+
+                    Dim wsGinfes As Ginfes.ServiceGinfesImplService = If(BoolProducao, New Ginfes.ServiceGinfesImplService, New Ginfes_Testes.ServiceGinfesImplService)
+                    wsGinfes.ClientCertificates.Add(ClasseXML.x509Cert)
+                    XmlRetorno = wsGinfes.CancelarNfseV3(Cabecalho_Ginfes(), stringXml)
+
+            End Select
+
+        Catch ex As Exception
+
+            CancelarNFSE = False
+
+            If MostraMensagens Then MsgBox(ex.Message & " - " & ex.Source)
+
+            If Not vCaminhoArquivoRetorno = "" Then
+                XmlRetorno = ex.Message & " - " & ex.Source
+            Else
+                RetornoErro = ex.Message & " - " & ex.Source
+            End If
+
+            Exit Function
+
+        End Try
+
+        ' Each service's success test is the one it gets in ConsultaLote.
+        Select Case intCodCidade
+            Case 3549904
+                CancelarNFSE = InStr(XmlRetorno, "<ListaMensagemRetorno/>") > 0
+            Case 2611606, 3205200, 3524402, 4209102, 4313409
+                CancelarNFSE = InStr(XmlRetorno, "ListaMensagemRetorno") = 0
+            Case Else
+                CancelarNFSE = InStr(XmlRetorno, "Correcao") = 0
+        End Select
+
+        If CancelarNFSE Then
+
+            RetornoErro = ""
+
+            If Not vCaminhoArquivoRetorno = "" Then
+
+                Dim xmlDocument As New XmlDocument
+
+                xmlDocument.LoadXml(XmlRetorno)
+
+                xmlDocument.Save(vCaminhoArquivoRetorno)
+
+            End If
+
+        Else
+            RetornoErro = XmlRetorno
+            XmlRetorno = ""
+            If MostraMensagens Then MsgBox(RetornoErro, MsgBoxStyle.Critical)
+        End If
+
     End Function
 
     ''' <summary>
