@@ -231,6 +231,45 @@ Assinar_Resto:
         End Try
     End Function
 
+    ''' <summary>
+    ''' Validates the internal file against the schema embedded as PelsaRa.PELSARA.xsd and, when
+    ''' caminhoXsdExterno names a file, against that schema too. Never throws: on failure it
+    ''' returns False with the messages in retornoErro, one a line.
+    ''' </summary>
+    Protected Friend Function ValidaXML(ByVal caminhoArquivo As String, ByRef retornoErro As String, ByVal caminhoXsdExterno As String) As Boolean
+        listaErro.Clear()
+        ParaValidacao = False
+
+        ' Reads the whole file through a validating reader, so the handler sees every error,
+        ' until a handler sets ParaValidacao.
+        Dim leValidando = Sub(schema As XmlSchema, handler As ValidationEventHandler)
+                              Dim settings As New XmlReaderSettings()
+                              settings.ValidationType = ValidationType.Schema
+                              settings.Schemas.Add(schema)
+                              AddHandler settings.ValidationEventHandler, handler
+                              Using reader As XmlReader = XmlReader.Create(caminhoArquivo, settings)
+                                  While Not ParaValidacao AndAlso reader.Read()
+                                  End While
+                              End Using
+                          End Sub
+
+        Try
+            Using xsd As System.IO.Stream = GetType(ClasseXML).Assembly.GetManifestResourceStream("PelsaRa.PELSARA.xsd")
+                leValidando(XmlSchema.Read(xsd, Nothing), AddressOf Valida_Eventos_XSD_Handler)
+            End Using
+            If caminhoXsdExterno <> "" Then
+                Using xsd As XmlReader = XmlReader.Create(caminhoXsdExterno)
+                    leValidando(XmlSchema.Read(xsd, Nothing), AddressOf Valida_Eventos_XSD_EXTERNO_Handler)
+                End Using
+            End If
+        Catch ex As Exception
+            ' A file or schema that can't be read (missing, not well-formed) is one more message.
+            listaErro.Add(ex.Message)
+        End Try
+        retornoErro = String.Join(vbCrLf, listaErro.ToArray())
+        Return listaErro.Count = 0
+    End Function
+
     Private Sub Valida_Eventos_XSD_Handler(ByVal sender As Object, ByVal args As ValidationEventArgs)
         If args.Exception.LineNumber = 2 Then
             ParaValidacao = True

@@ -1,11 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.ComponentModel
-Imports System.Web.Services
-Imports System.Web.Services.Protocols
-Imports System.Xml.Serialization
-
 Namespace IssNetOnLineAbrasf_Ws_Servicos
 
     ''' <summary>
@@ -20,65 +15,12 @@ Namespace IssNetOnLineAbrasf_Ws_Servicos
     Public Class Servicos
         Inherits Global.PelsaRa.PrefeituraNovoHamburgo.Servicos
 
-        ''' <summary>
-        ''' True once the credentials choice must be left alone: a caller set UseDefaultCredentials,
-        ''' or the first Url was not local. False only while default credentials are on because
-        ''' the address is local.
-        ''' </summary>
-        Private useDefaultCredentialsSetExplicitly As Boolean
-
         '''<remarks/>
         Public Sub New()
             MyBase.New
-            ' Goes through the shadowing Url setter below.
+            ' The base class's Url setter keeps its credentials handling for this address too.
             Me.Url = Global.PelsaRa.My.MySettings.Default.PelsaRa_IssNetOnLineAbrasf_Ws_Servicos_Servicos
-            If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
-                Me.UseDefaultCredentials = true
-                ' Must follow the line above: the shadowing setter always sets the flag.
-                Me.useDefaultCredentialsSetExplicitly = false
-            Else
-                Me.useDefaultCredentialsSetExplicitly = true
-            End If
         End Sub
-
-        Public Shadows Property Url() As String
-            Get
-                Return MyBase.Url
-            End Get
-            Set
-                ' Automatic default credentials are dropped when moving from a local to a remote
-                ' address, unless a caller chose them.
-                If (((Me.IsLocalFileSystemWebService(MyBase.Url) = true)  _
-                            AndAlso (Me.useDefaultCredentialsSetExplicitly = false))  _
-                            AndAlso (Me.IsLocalFileSystemWebService(value) = false)) Then
-                    MyBase.UseDefaultCredentials = false
-                End If
-                MyBase.Url = value
-            End Set
-        End Property
-
-        Public Shadows Property UseDefaultCredentials() As Boolean
-            Get
-                Return MyBase.UseDefaultCredentials
-            End Get
-            Set
-                MyBase.UseDefaultCredentials = value
-                Me.useDefaultCredentialsSetExplicitly = true
-            End Set
-        End Property
-
-        Private Function IsLocalFileSystemWebService(ByVal url As String) As Boolean
-            If ((url Is Nothing)  _
-                        OrElse (url Is String.Empty)) Then
-                Return false
-            End If
-            Dim wsUri As System.Uri = New System.Uri(url)
-            If ((wsUri.Port >= 1024)  _
-                        AndAlso (String.Compare(wsUri.Host, "localHost", System.StringComparison.OrdinalIgnoreCase) = 0)) Then
-                Return true
-            End If
-            Return false
-        End Function
     End Class
 
 End Namespace

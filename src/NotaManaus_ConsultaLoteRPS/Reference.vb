@@ -1,11 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.ComponentModel
-Imports System.Web.Services
-Imports System.Web.Services.Protocols
-Imports System.Xml.Serialization
-
 Namespace NotaManaus_ConsultaLoteRPS
 
     ''' <summary>
