@@ -45,6 +45,14 @@ Public Class StandIn
     Private ReadOnly processo As Process
 
     Public Sub New()
+        ' The addresses of examples/App.config, the example's configuration, go into the library's
+        ' settings here: Mono's settings provider reads no configuration in the test host.
+        Dim config As New XmlDocument
+        config.Load(Path.Combine(Raiz(), "examples", "App.config"))
+        For Each setting As XmlElement In config.SelectNodes("//PelsaRa.My.MySettings/setting")
+            PelsaRa.My.MySettings.Default(setting.GetAttribute("name")) = setting("value").InnerText
+        Next
+
         Dim exe = Path.Combine(Raiz(), "stubs", "NfseStandIn", "bin", "Debug", "net48", "NfseStandIn.exe")
         processo = Process.Start(New ProcessStartInfo("mono", """" & exe & """ 8765") With {.UseShellExecute = False})
         For tentativa = 1 To 100
