@@ -31,8 +31,12 @@ Public Class TrabalhosTests
     <Fact>
     Public Sub EnviarEntregaOLoteAssinadoEDevolveORecibo()
         Dim arquivo = Lote(3548708)
-        Dim recibo = Envia(arquivo)
+        ' A path on entry is where the receipt is saved.
+        Dim caminhoRecibo = Path.Combine(Path.GetDirectoryName(arquivo), "recibo.xml")
+        Dim recibo = caminhoRecibo
+        Assert.True(nfse.Enviar(arquivo, recibo, erro, False, Subject), erro)
         Assert.Contains("Protocolo>", recibo)
+        Assert.Contains("Protocolo>", File.ReadAllText(caminhoRecibo))
         Assert.Equal("", erro)
         ' The signed copy of what was sent stands beside the internal file.
         Assert.Contains("Signature", File.ReadAllText(Path.Combine(Path.GetDirectoryName(arquivo), "prefeitura_lote.xml")))
