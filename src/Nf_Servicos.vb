@@ -231,9 +231,9 @@ Imports System.Runtime.InteropServices
         Dim stringXml As String = ""
 
         Select Case intCodCidade
-            ' These cities send the query unsigned and select no certificate here. The blocks
-            ' below that attach a certificate use whatever ClasseXML.x509Cert already holds.
-            Case 2611606, 1302603, 3304557, 4106902, 4313409
+            ' This city sends the query unsigned and selects no certificate: its block attaches
+            ' none.
+            Case 4313409
                 stringXml = XmlConsultaSituacao
 
             Case Else
@@ -245,9 +245,10 @@ Imports System.Runtime.InteropServices
                 End If
 
 
-                ' These two cities get a certificate for the connection but send the query
+                ' These cities get a certificate for the connection but send the query
                 ' unsigned.
-                If intCodCidade = 4314902 Or intCodCidade = 3549904 Then
+                If intCodCidade = 4314902 Or intCodCidade = 3549904 Or intCodCidade = 2611606 Or
+                   intCodCidade = 1302603 Or intCodCidade = 3304557 Or intCodCidade = 4106902 Then
 
                     stringXml = XmlConsultaSituacao
 
@@ -515,6 +516,10 @@ bloco_PublicaBr:
                 wsSaoJose.ClientCertificates.Add(ClasseXML.x509Cert)
                 XmlRetorno = wsSaoJose.ConsultarSituacaoLoteRpsV3(xmlCabecalhoSaoJose, stringXml)
 
+            Else
+
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
+
             End If
 
         Catch ex As Exception
@@ -580,6 +585,8 @@ bloco_Recife:
 
             Else
 
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
+
             End If
 
         Catch ex As Exception
@@ -614,6 +621,8 @@ bloco_Manaus:
 
             Else
 
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
+
             End If
 
         Catch ex As Exception
@@ -646,6 +655,8 @@ bloco_Curitiba:
                 XmlRetorno = objNfseCuritiba.RecepcionarXml("ConsultarSituacaoLoteRps", stringXml)
 
             Else
+
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
 
             End If
 
@@ -714,12 +725,12 @@ bloco_arquivo:
             Case 2611606, 3304557, 1302603, 4106902, 3549904, 4314902
 
                 ' This takes the first Situacao element anywhere in the response. When the
-                ' response has none, Item(0) is Nothing and this line throws.
-                Dim situacao = docRetorno.GetElementsByTagName("Situacao").Item(0).InnerText
+                ' response has none, as an error response, the situation reads as "".
+                Dim situacao = docRetorno.GetElementsByTagName("Situacao").Item(0)?.InnerText
 
-                ' Values outside 1 to 4 set nothing, so the result stays False and RetornoErro
-                ' keeps its previous value. For situations 1 to 3, the digit itself is returned in
-                ' RetornoErro.
+                ' Other values outside 1 to 4 set nothing, so the result stays False and
+                ' RetornoErro keeps its previous value. For situations 1 to 3, the digit itself is
+                ' returned in RetornoErro.
                 Select Case situacao
 
                     Case "1", "2", "3"
@@ -730,12 +741,15 @@ bloco_arquivo:
                     Case "4"
                         RetornoErro = ""
                         ConsultaSituacaoLote = True
+                    Case ""
+                        RetornoErro = "Não foi Possivel obter o retorno da Situação do Lote."
+                        ConsultaSituacaoLote = False
                 End Select
             Case Else
                 ' This read goes by position. It assumes ChildNodes(0) is the XML declaration, so
                 ' ChildNodes(1) is the root element, and that the situation is the root's second
-                ' child node.
-                Dim situacao = docRetorno.ChildNodes(1).ChildNodes(1).InnerText
+                ' child node. A root with no second child, as an error response, reads as "".
+                Dim situacao = docRetorno.ChildNodes(1).ChildNodes(1)?.InnerText
 
                 Select Case situacao
                     Case "1", "2", "3"
@@ -800,7 +814,7 @@ bloco_arquivo:
 
                 Select Case intCodCidade
                     ' These cities send the query unsigned, with no certificate selected here.
-                    Case 1302603, 2611606, 3205200, 3304557, 3509502, 3549904, 4106902, 4209102, 4313409
+                    Case 3205200, 3509502, 4313409
 
                         stringXml = XmlConsultaLote
 
@@ -817,7 +831,7 @@ bloco_arquivo:
 
                             ' These cities get a certificate for the connection, but the query
                             ' stays unsigned.
-                            Case 3524402, 3549904, 4314902
+                            Case 1302603, 2611606, 3304557, 3524402, 3549904, 4106902, 4209102, 4314902
 
 
                                 stringXml = XmlConsultaLote
@@ -1303,6 +1317,10 @@ bloco_PublicaBr:
                 wsSaoJose.ClientCertificates.Add(ClasseXML.x509Cert)
                 XmlRetorno = wsSaoJose.ConsultarLoteRpsV3(xmlCabecalhoSaoJose, stringXml)
 
+            Else
+
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
+
             End If
 
         Catch ex As Exception
@@ -1391,6 +1409,8 @@ bloco_Recife:
 
             Else
 
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
+
             End If
 
         Catch ex As Exception
@@ -1433,6 +1453,8 @@ bloco_Vitoria:
                 XmlRetorno = objConsulta.consultarLoteRps(stringXml)
 
             Else
+
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
 
             End If
 
@@ -1478,6 +1500,8 @@ bloco_Manaus:
 
             Else
 
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
+
             End If
 
         Catch ex As Exception
@@ -1521,6 +1545,8 @@ bloco_Curitiba:
                 XmlRetorno = objNfseCuritiba.RecepcionarXml("ConsultarLoteRps", stringXml)
 
             Else
+
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
 
             End If
 
@@ -1629,12 +1655,14 @@ bloco_arquivo:
 
                 Case 2611606
 
+                    If Not BoolProducao Then Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
                     Dim objNfse As New Nfse_v01
                     objNfse.ClientCertificates.Add(ClasseXML.x509Cert)
                     XmlRetorno = objNfse.CancelarNfse(stringXml)
 
                 Case 3205200
 
+                    If Not BoolProducao Then Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
                     Dim objCancelamento As New PrefeituraVilaVelha_ES.Abrasf23
                     objCancelamento.ClientCertificates.Add(ClasseXML.x509Cert)
                     XmlRetorno = objCancelamento.cancelarNfse(stringXml)
@@ -1647,6 +1675,7 @@ bloco_arquivo:
 
                 Case 3549904
 
+                    If Not BoolProducao Then Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
                     Dim wsSaoJose As New NotaJoseense.NotaFiscalSoap
                     wsSaoJose.ClientCertificates.Add(ClasseXML.x509Cert)
                     XmlRetorno = wsSaoJose.CancelarNfseV3(Cabecalho_SaoJoseDosCampos(), stringXml)
@@ -2138,6 +2167,8 @@ bloco_Recife:
 
             Else
 
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
+
             End If
 
         Catch ex As Exception
@@ -2162,6 +2193,8 @@ bloco_Manaus:
 
             Else
 
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
+
             End If
 
         Catch ex As Exception
@@ -2184,6 +2217,8 @@ bloco_Vitoria:
                 XmlRetorno = objEnvio.recepcionarLoteRpsSincrono(XmlAssinado)
 
             Else
+
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
 
             End If
 
@@ -2208,6 +2243,8 @@ bloco_SaoJose:
             If BoolProducao Then
                 wsSaoJose.ClientCertificates.Add(ClasseXML.x509Cert)
                 XmlRetorno = wsSaoJose.RecepcionarLoteRpsV3(xmlCabecalhoSaoJose, XmlAssinado)
+            Else
+                Throw New Exception("Não existe ambiente de homologação definido para a cidade de código: " & intCodCidade)
             End If
 
         Catch ex As Exception
@@ -2238,12 +2275,19 @@ bloco_Curitiba:
 
             Else
 
-                ' Outside production, the batch is only validated and not sent.
+                ' Outside production, the batch is only validated and not sent. The response is
+                ' the list of validation messages, serialized for the text test below; a list
+                ' with no message (MensagemRetorno comes back Nothing) is a valid batch.
                 Dim glm As NotaCuritibana.ListaMensagemRetorno
 
                 glm = objNfseCuritiba.ValidarXml(XmlAssinado)
 
-                If glm.MensagemRetorno.Length > 0 Then XmlRetorno = ""
+                Dim x As New System.Xml.Serialization.XmlSerializer(glm.GetType)
+                Dim mem As New System.IO.StringWriter
+                x.Serialize(mem, glm)
+                XmlRetorno = mem.ToString
+
+                If glm.MensagemRetorno Is Nothing Then Return True
 
             End If
 

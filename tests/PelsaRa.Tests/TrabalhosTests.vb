@@ -83,6 +83,8 @@ Public Class TrabalhosTests
     Public Sub CadaServicoRecebeOLoteEResponde(codCidade As Long, producao As Boolean)
         Dim arquivo = Lote(codCidade, producao)
         Dim recibo = Envia(arquivo)
+        ' The queries run as in a new process of the caller: no certificate selected yet.
+        ClasseXML.x509Cert = Nothing
         If Array.IndexOf(ComConsultaSituacao, codCidade) >= 0 Then
             Assert.True(nfse.ConsultaSituacaoLote(recibo, arquivo, retorno, erro, False, Subject), erro)
         End If
@@ -114,6 +116,43 @@ Public Class TrabalhosTests
         Assert.False(nfse.CancelarNFSE(consulta, arquivo, retorno, erro, False, Subject))
         Assert.Equal("", retorno)
         Assert.NotEqual("", erro)
+    End Sub
+
+    ' These cities have no homologation service: in homologation each job fails with that
+    ' message, sending nothing, not even the cancel of an NFS-e issued in production.
+    <Theory>
+    <InlineData(1302603)>
+    <InlineData(2611606)>
+    <InlineData(3205200)>
+    <InlineData(3549904)>
+    Public Sub HomologacaoSemServicoNaoEnviaNada(codCidade As Long)
+        Dim consulta = EnviaEConsultaLote(Lote(codCidade))
+        Dim arquivo = Lote(codCidade, False)
+        Dim mensagem = "Não existe ambiente de homologação definido para a cidade de código: " & codCidade
+        Assert.False(nfse.Enviar(arquivo, retorno, erro, False, Subject))
+        Assert.StartsWith(mensagem, erro)
+        ' With a return path, the message comes back in XmlRetorno.
+        Dim caminho = Path.Combine(Path.GetDirectoryName(arquivo), "retorno.xml")
+        Assert.False(nfse.ConsultaLote("<Protocolo>1</Protocolo>", arquivo, caminho, erro, False, Subject))
+        Assert.StartsWith(mensagem, caminho)
+        Assert.False(nfse.ConsultaSituacaoLote("<Protocolo>1</Protocolo>", arquivo, retorno, erro, False, Subject))
+        Assert.False(nfse.CancelarNFSE(consulta, arquivo, retorno, erro, False, Subject))
+    End Sub
+
+    ' Curitiba's homologation only validates the lot: a valid one passes, with its empty list of
+    ' messages saved at the return path; one the service refuses comes back in RetornoErro. There
+    ' is no homologation query.
+    <Fact>
+    Public Sub CuritibaEmHomologacaoSoValidaOLote()
+        Dim arquivo = Lote(4106902, False)
+        Dim caminho = Path.Combine(Path.GetDirectoryName(arquivo), "retorno.xml")
+        Dim validacao = caminho
+        Assert.True(nfse.Enviar(arquivo, validacao, erro, False, Subject), erro)
+        Assert.Contains("ListaMensagemRetorno", File.ReadAllText(caminho))
+        Assert.False(nfse.Enviar(arquivo, retorno, erro, False, "CN=PELSARA VENCIDO, OU=Teste, O=ICP-Brasil, C=BR", True))
+        Assert.Contains("MensagemRetorno", erro)
+        Assert.False(nfse.ConsultaLote("<Protocolo>1</Protocolo>", arquivo, retorno, erro, False, Subject))
+        Assert.StartsWith("Não existe ambiente de homologação definido para a cidade de código: 4106902", erro)
     End Sub
 
     <Fact>
@@ -150,6 +189,9 @@ Public Class TrabalhosTests
         Assert.False(nfse.Enviar(Lote(3548708), retorno, erro, False, "CN=PELSARA VENCIDO, OU=Teste, O=ICP-Brasil, C=BR", True))
         Assert.Equal("", retorno)
         Assert.Contains("ListaMensagemRetorno", erro)
+        ' A refused situation query has no situation to read.
+        Assert.False(nfse.ConsultaSituacaoLote("<Protocolo>1</Protocolo>", Lote(3548708), retorno, erro, False, "CN=PELSARA VENCIDO, OU=Teste, O=ICP-Brasil, C=BR", True))
+        Assert.Equal("Não foi Possivel obter o retorno da Situação do Lote.", erro)
     End Sub
 
 End Class
