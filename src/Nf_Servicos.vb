@@ -27,7 +27,6 @@ Imports PelsaRa.NotaJoseense
 Imports PelsaRa.NotaCarioca
 Imports PelsaRa.NotaCarioca_Testes
 Imports PelsaRa.NotaCuritibana
-Imports PelsaRa.NotaLegal_Homologacao
 Imports PelsaRa.PrefeituraVilaVelha_ES
 Imports PelsaRa.NotaLegal_PortoAlegre
 Imports PelsaRa.IssNetOnLineAbrasf_Ws_Servicos
