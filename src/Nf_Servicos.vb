@@ -164,9 +164,9 @@ Imports System.Runtime.InteropServices
         ' Example: C:\lotes\nota1.xml is saved as C:\lotes\prefeitura_nota1.xml. Dir returns only
         ' the file name, and it finds the file because it was just loaded. The service receives
         ' strNfeS_Assinado itself, not this file.
-        Dim NfeKey = System.IO.Directory.GetParent(CaminhoArquivoXML).ToString
-        NfeKey = NfeKey & "\prefeitura_" & Dir(CaminhoArquivoXML)
-        doc.Save(NfeKey)
+        Dim vCaminhoArquivoCopia = System.IO.Directory.GetParent(CaminhoArquivoXML).ToString
+        vCaminhoArquivoCopia = vCaminhoArquivoCopia & "\prefeitura_" & Dir(CaminhoArquivoXML)
+        doc.Save(vCaminhoArquivoCopia)
 
         ' On failure, EnviaWsArquivoNfe leaves the response or exception text in XmlRetorno. It is
         ' moved to RetornoErro so a caller never treats it as a return document.
@@ -279,9 +279,9 @@ Imports System.Runtime.InteropServices
             Dim doc As New XmlDocument
             doc.LoadXml(stringXml)
 
-            Dim NfeKey = System.IO.Directory.GetParent(ArquivoXmlEllas).ToString
-            NfeKey = NfeKey & "\ConsultaSituacao_" & Dir(ArquivoXmlEllas)
-            doc.Save(NfeKey)
+            Dim vCaminhoArquivoCopia = System.IO.Directory.GetParent(ArquivoXmlEllas).ToString
+            vCaminhoArquivoCopia = vCaminhoArquivoCopia & "\ConsultaSituacao_" & Dir(ArquivoXmlEllas)
+            doc.Save(vCaminhoArquivoCopia)
 
         End If
 
@@ -318,16 +318,16 @@ Imports System.Runtime.InteropServices
                 GoTo bloco_Ginfes
 
             Case 3549904
-                GoTo bloco_PublicaBr
+                GoTo bloco_SaoJose
 
             Case 4118204
                 GoTo bloco_Ginfes
 
             Case 4208203
-                GoTo bloco_Abrasf
+                GoTo bloco_PublicaBr_Itajai
 
             Case 4313409
-                GoTo bloco_Abrapi
+                GoTo bloco_NovoHamburgo
 
             Case 4314902
                 GoTo bloco_NotaLegal
@@ -384,21 +384,21 @@ bloco_Ginfes:
 
 
 ' No client certificate is attached for this service, and the query goes unsigned.
-bloco_Abrapi:
+bloco_NovoHamburgo:
 
-        Dim objABRAPI As New PrefeituraNovoHamburgo.Servicos
-        Dim objAbrasfNHProducao As New IssNetOnLineAbrasf_Ws_Servicos.Servicos
+        Dim objNovoHamburgo As New PrefeituraNovoHamburgo.Servicos
+        Dim objNovoHamburgoHomologacao As New IssNetOnLineAbrasf_Ws_Servicos.Servicos
 
 
         Try
 
             If BoolProducao Then
 
-                XmlRetorno = objABRAPI.ConsultarSituacaoLoteRPS(stringXml)
+                XmlRetorno = objNovoHamburgo.ConsultarSituacaoLoteRPS(stringXml)
 
             Else
 
-                XmlRetorno = objAbrasfNHProducao.ConsultarSituacaoLoteRPS(stringXml)
+                XmlRetorno = objNovoHamburgoHomologacao.ConsultarSituacaoLoteRPS(stringXml)
 
             End If
 
@@ -423,21 +423,21 @@ bloco_Abrapi:
 
 ' The query was signed above with Prestador and Protocolo, but no client certificate is attached
 ' to the connection.
-bloco_Abrasf:
+bloco_PublicaBr_Itajai:
 
-        Dim objPJJaraguaProdutivo As New PublicaBr_Itajai.ServicesService
-        Dim objPJJaraguaTestes As New PublicaBr_ItajaiTestes.ServicesService
+        Dim objPublicaBrProducao As New PublicaBr_Itajai.ServicesService
+        Dim objPublicaBrTestes As New PublicaBr_ItajaiTestes.ServicesService
 
 
         Try
 
             If BoolProducao Then
 
-                XmlRetorno = objPJJaraguaProdutivo.ConsultarSituacaoLoteRps(stringXml)
+                XmlRetorno = objPublicaBrProducao.ConsultarSituacaoLoteRps(stringXml)
 
             Else
 
-                XmlRetorno = objPJJaraguaTestes.ConsultarSituacaoLoteRps(stringXml)
+                XmlRetorno = objPublicaBrTestes.ConsultarSituacaoLoteRps(stringXml)
 
             End If
 
@@ -503,7 +503,7 @@ bloco_NotaLegal:
 
         GoTo bloco_arquivo
 
-bloco_PublicaBr:
+bloco_SaoJose:
         Dim wsSaoJose As New NotaJoseense.NotaFiscalSoap
 
         Dim xmlCabecalhoSaoJose As String = Cabecalho_SaoJoseDosCampos()
@@ -862,9 +862,9 @@ bloco_arquivo:
                     Dim doc As New XmlDocument
                     doc.LoadXml(stringXml)
 
-                    Dim NfeKey = System.IO.Directory.GetParent(ArquivoXmlEllas).ToString
-                    NfeKey = NfeKey & "\ConsultaLote_" & Dir(ArquivoXmlEllas)
-                    doc.Save(NfeKey)
+                    Dim vCaminhoArquivoCopia = System.IO.Directory.GetParent(ArquivoXmlEllas).ToString
+                    vCaminhoArquivoCopia = vCaminhoArquivoCopia & "\ConsultaLote_" & Dir(ArquivoXmlEllas)
+                    doc.Save(vCaminhoArquivoCopia)
 
                 End If
 
@@ -880,7 +880,7 @@ bloco_arquivo:
                 GoTo bloco_Recife
 
             Case 3205200
-                GoTo bloco_Vitoria
+                GoTo bloco_VilaVelha
 
             Case 3304557
                 GoTo bloco_Carioca
@@ -910,7 +910,7 @@ bloco_arquivo:
                 GoTo bloco_Ginfes
 
             Case 3549904
-                GoTo bloco_PublicaBr
+                GoTo bloco_SaoJose
 
             Case 3550308
                 GoTo bloco_PrefeituraSaoPaulo
@@ -1120,18 +1120,18 @@ bloco_Joinville:
 
 bloco_NovoHamburgo:
 
-        Dim objABRAPI As New PrefeituraNovoHamburgo.Servicos
-        Dim objAbraspProducao As New IssNetOnLineAbrasf_Ws_Servicos.Servicos
+        Dim objNovoHamburgo As New PrefeituraNovoHamburgo.Servicos
+        Dim objNovoHamburgoHomologacao As New IssNetOnLineAbrasf_Ws_Servicos.Servicos
 
         Try
 
             If BoolProducao Then
 
-                XmlRetorno = objABRAPI.ConsultarLoteRps(stringXml)
+                XmlRetorno = objNovoHamburgo.ConsultarLoteRps(stringXml)
 
             Else
 
-                XmlRetorno = objAbraspProducao.ConsultarLoteRps(stringXml)
+                XmlRetorno = objNovoHamburgoHomologacao.ConsultarLoteRps(stringXml)
 
             End If
 
@@ -1165,18 +1165,18 @@ bloco_NovoHamburgo:
 
 bloco_PublicaBr_Itajai:
 
-        Dim objPJJaraguaProdutivo As New PublicaBr_Itajai.ServicesService
-        Dim objPJJaraguaTestes As New PublicaBr_ItajaiTestes.ServicesService
+        Dim objPublicaBrProducao As New PublicaBr_Itajai.ServicesService
+        Dim objPublicaBrTestes As New PublicaBr_ItajaiTestes.ServicesService
 
         Try
 
             If BoolProducao Then
 
-                XmlRetorno = objPJJaraguaProdutivo.ConsultarLoteRps(stringXml)
+                XmlRetorno = objPublicaBrProducao.ConsultarLoteRps(stringXml)
 
             Else
 
-                XmlRetorno = objPJJaraguaTestes.ConsultarLoteRps(stringXml)
+                XmlRetorno = objPublicaBrTestes.ConsultarLoteRps(stringXml)
 
             End If
 
@@ -1304,7 +1304,7 @@ bloco_NotaLegal:
 
         GoTo bloco_arquivo
 
-bloco_PublicaBr:
+bloco_SaoJose:
         Dim wsSaoJose As New NotaJoseense.NotaFiscalSoap
 
         Dim xmlCabecalhoSaoJose As String = Cabecalho_SaoJoseDosCampos()
@@ -1443,7 +1443,7 @@ bloco_Recife:
 
 ' No client certificate is attached here, while EnviaWsArquivoNfe attaches one for the same
 ' service.
-bloco_Vitoria:
+bloco_VilaVelha:
         Dim objConsulta As New PrefeituraVilaVelha_ES.Abrasf23
         Try
 
@@ -1711,9 +1711,9 @@ bloco_arquivo:
                 Case 4313409
 
                     ' The homologation clients derive from the production ones.
-                    Dim objABRAPI As PrefeituraNovoHamburgo.Servicos = If(BoolProducao, New PrefeituraNovoHamburgo.Servicos, New IssNetOnLineAbrasf_Ws_Servicos.Servicos)
-                    objABRAPI.ClientCertificates.Add(ClasseXML.x509Cert)
-                    XmlRetorno = objABRAPI.CancelarNfse(stringXml)
+                    Dim objNovoHamburgo As PrefeituraNovoHamburgo.Servicos = If(BoolProducao, New PrefeituraNovoHamburgo.Servicos, New IssNetOnLineAbrasf_Ws_Servicos.Servicos)
+                    objNovoHamburgo.ClientCertificates.Add(ClasseXML.x509Cert)
+                    XmlRetorno = objNovoHamburgo.CancelarNfse(stringXml)
 
                 Case Else
 
@@ -1840,7 +1840,7 @@ bloco_arquivo:
                 GoTo bloco_Manaus
 
             Case 3205200
-                GoTo bloco_Vitoria
+                GoTo bloco_VilaVelha
 
             Case 2611606
                 GoTo bloco_Recife
@@ -1980,17 +1980,17 @@ bloco_Ginfes:
         GoTo final
 bloco_PublicaBr_Itajai:
 
-        Dim objPJJaraguaProdutivo As New PublicaBr_Itajai.ServicesService
-        Dim objPJJaraguaTestes As New PublicaBr_ItajaiTestes.ServicesService
+        Dim objPublicaBrProducao As New PublicaBr_Itajai.ServicesService
+        Dim objPublicaBrTestes As New PublicaBr_ItajaiTestes.ServicesService
         Try
             ServicePointManager.Expect100Continue = False
             If BoolProducao Then
 
-                XmlRetorno = objPJJaraguaProdutivo.RecepcionarLoteRps(XmlAssinado)
+                XmlRetorno = objPublicaBrProducao.RecepcionarLoteRps(XmlAssinado)
 
             Else
 
-                XmlRetorno = objPJJaraguaTestes.RecepcionarLoteRps(XmlAssinado)
+                XmlRetorno = objPublicaBrTestes.RecepcionarLoteRps(XmlAssinado)
 
             End If
 
@@ -2076,17 +2076,17 @@ bloco_Joinville:
 
 bloco_NovoHamburgo:
 
-        Dim objABRAPI As New PrefeituraNovoHamburgo.Servicos
-        Dim objAbraspProducao As New IssNetOnLineAbrasf_Ws_Servicos.Servicos
+        Dim objNovoHamburgo As New PrefeituraNovoHamburgo.Servicos
+        Dim objNovoHamburgoHomologacao As New IssNetOnLineAbrasf_Ws_Servicos.Servicos
 
         Try
 
             If BoolProducao Then
-                objABRAPI.ClientCertificates.Add(ClasseXML.x509Cert)
-                XmlRetorno = objABRAPI.RecepcionarLoteRps(XmlAssinado)
+                objNovoHamburgo.ClientCertificates.Add(ClasseXML.x509Cert)
+                XmlRetorno = objNovoHamburgo.RecepcionarLoteRps(XmlAssinado)
             Else
-                objAbraspProducao.ClientCertificates.Add(ClasseXML.x509Cert)
-                XmlRetorno = objAbraspProducao.RecepcionarLoteRps(XmlAssinado)
+                objNovoHamburgoHomologacao.ClientCertificates.Add(ClasseXML.x509Cert)
+                XmlRetorno = objNovoHamburgoHomologacao.RecepcionarLoteRps(XmlAssinado)
             End If
 
         Catch ex As Exception
@@ -2206,7 +2206,7 @@ bloco_Manaus:
 
         GoTo final
 
-bloco_Vitoria:
+bloco_VilaVelha:
 
         Dim objEnvio As New PrefeituraVilaVelha_ES.Abrasf23
         Try
