@@ -16,10 +16,10 @@ Friend Class ClasseXML
 
     Protected Friend Shared x509Cert As System.Security.Cryptography.X509Certificates.X509Certificate2 = Nothing
     ''' <summary>
-    ''' Never throws. On failure it returns Nothing with the message in retornoErro. CerSerie holds
-    ''' a Subject distinguished name, not a serial number.
+    ''' Never throws. On failure it returns Nothing with the message in retornoErro. CerDigitalSubject
+    ''' is the certificate's Subject distinguished name.
     ''' </summary>
-    Protected Friend Shared Function SelecionarCertificado(ByRef CerSerie As String, ByRef retornoErro As String, MostrarTodosCertificados As Boolean) _
+    Protected Friend Shared Function SelecionarCertificado(ByRef CerDigitalSubject As String, ByRef retornoErro As String, MostrarTodosCertificados As Boolean) _
            As System.Security.Cryptography.X509Certificates.X509Certificate2
         Dim _X509Certificate2 As New System.Security.Cryptography.X509Certificates.X509Certificate2
         Dim _X509certGroup As System.Security.Cryptography.X509Certificates.X509Certificate2Collection
@@ -28,7 +28,7 @@ Friend Class ClasseXML
             Dim coll As System.Security.Cryptography.X509Certificates.X509Certificate2Collection
             Dim Collection As System.Security.Cryptography.X509Certificates.X509Certificate2Collection
             Dim selection As System.Security.Cryptography.X509Certificates.X509Certificate2Collection
-            Dim bFlag As IntPtr
+            Dim hwndParent As IntPtr
             _X509Store.Open(System.Security.Cryptography.X509Certificates.OpenFlags.OpenExistingOnly)
             coll = _X509Store.Certificates
             ' Without MostrarTodosCertificados, a certificate must be valid now, allow digital
@@ -42,10 +42,10 @@ Friend Class ClasseXML
                     selection = selection.Find(System.Security.Cryptography.X509Certificates.X509FindType.FindBySubjectName, "ICP-Brasil", True)
                 End If
             End If
-            If CerSerie = "" Then
+            If CerDigitalSubject = "" Then
                 _X509certGroup = System.Security.Cryptography.X509Certificates.X509Certificate2UI.SelectFromCollection _
                     (selection, "Certificados Digitais", "Selecione o Certificado Digital para uso no aplicativo", _
-                    System.Security.Cryptography.X509Certificates.X509SelectionFlag.SingleSelection, bFlag)
+                    System.Security.Cryptography.X509Certificates.X509SelectionFlag.SingleSelection, hwndParent)
                 If _X509certGroup.Count = 0 Then
                     _X509Certificate2.Reset()
                     Throw New System.Exception("Nenhum certificado digital foi selecionado ou o certificado selecionado está com problemas.")
@@ -53,10 +53,10 @@ Friend Class ClasseXML
                 _X509Certificate2 = _X509certGroup(0)
                 ' Written back through ByRef, so a later call finds the same certificate without
                 ' showing the dialog again.
-                CerSerie = _X509Certificate2.Subject.ToString
+                CerDigitalSubject = _X509Certificate2.Subject.ToString
             Else
                 ' The subject lookup checks the chain only when the filtered list is in use.
-                _X509certGroup = selection.Find(System.Security.Cryptography.X509Certificates.X509FindType.FindBySubjectDistinguishedName, CerSerie, IIf(MostrarTodosCertificados = True, False, True))
+                _X509certGroup = selection.Find(System.Security.Cryptography.X509Certificates.X509FindType.FindBySubjectDistinguishedName, CerDigitalSubject, IIf(MostrarTodosCertificados = True, False, True))
                 If _X509certGroup.Count = 0 Then
                     _X509Certificate2.Reset()
                     Throw New System.Exception("Certificado digital não encontrado")
@@ -75,13 +75,13 @@ Friend Class ClasseXML
 
     Protected Friend Function AssinaXML(ByVal XMLString As String, ByRef retornoXMLAssinado As String, ByRef retornoErro As String, Optional ByVal CriptografaCampo As String = "", Optional ByVal AssinaCampo As String = "", Optional ByVal CriptografaCampo2 As String = "", Optional ByVal InserirAntesdoCampo As String = "", Optional ByVal codCidade As Long = 0) As Boolean
         Try
-            Dim serialnumber As String = ""
+            Dim subject As String = ""
 
 
             ' The signing key is looked up in the store by the Subject of the shared x509Cert,
             ' which this method never sets. The first match is used.
             If (ClasseXML.x509Cert IsNot Nothing) Then
-                serialnumber = x509Cert.Subject.ToString
+                subject = x509Cert.Subject.ToString
             End If
 
             Dim cert As System.Security.Cryptography.X509Certificates.X509Certificate2 = New X509Certificate2()
@@ -89,7 +89,7 @@ Friend Class ClasseXML
             store.Open(OpenFlags.OpenExistingOnly)
             Dim coll As X509Certificate2Collection = store.Certificates
             ' Here validOnly is False, so an expired or untrusted certificate still signs.
-            Dim collection As X509Certificate2Collection = coll.Find(X509FindType.FindBySubjectDistinguishedName, serialnumber, False)
+            Dim collection As X509Certificate2Collection = coll.Find(X509FindType.FindBySubjectDistinguishedName, subject, False)
             If collection.Count = 0 Then
                 retornoErro = "Problemas no certificado digital. "
                 Return False
