@@ -53,10 +53,10 @@ Friend Class ClasseXML
                 _X509Certificate2 = _X509certGroup(0)
                 ' Written back through ByRef, so a later call finds the same certificate without
                 ' showing the dialog again.
-                CerDigitalSubject = _X509Certificate2.Subject.ToString
+                CerDigitalSubject = _X509Certificate2.Subject
             Else
                 ' The subject lookup checks the chain only when the filtered list is in use.
-                _X509certGroup = selection.Find(System.Security.Cryptography.X509Certificates.X509FindType.FindBySubjectDistinguishedName, CerDigitalSubject, IIf(MostrarTodosCertificados = True, False, True))
+                _X509certGroup = selection.Find(System.Security.Cryptography.X509Certificates.X509FindType.FindBySubjectDistinguishedName, CerDigitalSubject, Not MostrarTodosCertificados)
                 If _X509certGroup.Count = 0 Then
                     _X509Certificate2.Reset()
                     Throw New System.Exception("Certificado digital não encontrado")
@@ -81,7 +81,7 @@ Friend Class ClasseXML
             ' The signing key is looked up in the store by the Subject of the shared x509Cert,
             ' which this method never sets. The first match is used.
             If (ClasseXML.x509Cert IsNot Nothing) Then
-                subject = x509Cert.Subject.ToString
+                subject = x509Cert.Subject
             End If
 
             Dim cert As System.Security.Cryptography.X509Certificates.X509Certificate2 = New X509Certificate2()
@@ -182,9 +182,7 @@ Assinar_Resto:
                         If ConTermoSignature < NumDoNo Then
                             ' A SignedXml holds a single computed signature, so each further
                             ' element needs a fresh instance and Reference.
-                            Reference = Nothing
                             Reference = New Reference
-                            signedXml = Nothing
                             signedXml = New SignedXml(doc)
                             signedXml.SigningKey = cert.PrivateKey
                             GoTo Assinar_Resto
@@ -193,9 +191,7 @@ Assinar_Resto:
                     End If
 
                     If CriptografaCampo2 <> "" Then
-                        Reference = Nothing
                         Reference = New Reference
-                        signedXml = Nothing
                         signedXml = New SignedXml(doc)
                         signedXml.SigningKey = cert.PrivateKey
 

@@ -192,8 +192,6 @@ Imports System.Runtime.InteropServices
 
                     xmlDocument.Save(vCaminhoArquivoRetorno)
 
-                    xmlDocument = Nothing
-
                 End If
 
         End Select
@@ -734,7 +732,6 @@ bloco_arquivo:
 
                     Case "1", "2", "3"
                         RetornoErro = docRetorno.GetElementsByTagName("Situacao").Item(0).InnerText
-                        XmlRetorno = XmlRetorno
                         If MostraMensagens Then MsgBox(RetornoErro, MsgBoxStyle.Critical)
                         ConsultaSituacaoLote = False
                     Case "4"
@@ -753,7 +750,6 @@ bloco_arquivo:
                 Select Case situacao
                     Case "1", "2", "3"
                         RetornoErro = docRetorno.ChildNodes(1).ChildNodes(1).InnerText
-                        XmlRetorno = XmlRetorno
                         If MostraMensagens Then MsgBox(RetornoErro, MsgBoxStyle.Critical)
                         ConsultaSituacaoLote = False
                     Case "4"
@@ -774,8 +770,6 @@ bloco_arquivo:
             xmlDocument.LoadXml(XmlRetorno)
 
             xmlDocument.Save(vCaminhoArquivoRetorno)
-
-            xmlDocument = Nothing
 
         End If
 
@@ -1593,8 +1587,6 @@ bloco_arquivo:
 
             xmlDocument.Save(vCaminhoArquivoRetorno)
 
-            xmlDocument = Nothing
-
         End If
 
     End Function
@@ -1781,14 +1773,12 @@ bloco_arquivo:
 
         If InsereCertificadoDigital Then
 
-            Dim encoding As New ASCIIEncoding
-            Dim bytesValor() As Byte = encoding.GetBytes(valor)
+            Dim bytesValor() As Byte
             Dim hashValor() As Byte
 
-            Dim rsa As New RSACryptoServiceProvider
             ' TryCast gives Nothing when the private key is not an RSACryptoServiceProvider, and
             ' the formatter below then throws.
-            rsa = TryCast(ClasseXML.x509Cert.PrivateKey, RSACryptoServiceProvider)
+            Dim rsa = TryCast(ClasseXML.x509Cert.PrivateKey, RSACryptoServiceProvider)
 
             Dim formatador As New RSAPKCS1SignatureFormatter(rsa)
             Dim sha1 As New SHA1CryptoServiceProvider
@@ -1916,7 +1906,7 @@ bloco_IssDigital:
         End Try
 
         ' Success requires exactly <Sucesso>true</Sucesso> in the response.
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "<Sucesso>true</Sucesso>") > 0, True, False)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "<Sucesso>true</Sucesso>") > 0
         GoTo final
 bloco_SaoPaulo_LoteNfe:
 
@@ -1943,7 +1933,7 @@ bloco_SaoPaulo_LoteNfe:
             Exit Function
         End Try
 
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "<Sucesso>true</Sucesso>") > 0, True, False)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "<Sucesso>true</Sucesso>") > 0
 
         GoTo final
 bloco_Ginfes:
@@ -1975,7 +1965,7 @@ bloco_Ginfes:
 
         ' Any ListaMensagemRetorno element means rejection, and a response without one counts as
         ' accepted.
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "ListaMensagemRetorno") > 0, False, True)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "ListaMensagemRetorno") = 0
 
         GoTo final
 bloco_PublicaBr_Itajai:
@@ -2001,7 +1991,7 @@ bloco_PublicaBr_Itajai:
 
         End Try
 
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "ListaMensagemRetorno") > 0, False, True)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "ListaMensagemRetorno") = 0
 
         GoTo final
 
@@ -2032,7 +2022,7 @@ bloco_Dranevia:
         End Try
 
 
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "ListaMensagemRetorno") > 0, False, True)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "ListaMensagemRetorno") = 0
 
         GoTo final
 
@@ -2070,7 +2060,7 @@ bloco_Joinville:
             Exit Function
         End Try
 
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "ListaMensagemRetorno") > 0, False, True)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "ListaMensagemRetorno") = 0
 
         GoTo final
 
@@ -2095,7 +2085,7 @@ bloco_NovoHamburgo:
             Exit Function
         End Try
 
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "ListaMensagemRetorno") > 0, False, True)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "ListaMensagemRetorno") = 0
 
         GoTo final
 
@@ -2127,7 +2117,7 @@ bloco_NotaLegal:
             Exit Function
         End Try
 
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "ListaMensagemRetorno") > 0, False, True)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "ListaMensagemRetorno") = 0
 
         GoTo final
 
@@ -2151,7 +2141,7 @@ bloco_Carioca:
             Exit Function
         End Try
 
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "ListaMensagemRetorno") > 0, False, True)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "ListaMensagemRetorno") = 0
 
         GoTo final
 
@@ -2176,7 +2166,7 @@ bloco_Recife:
             Exit Function
         End Try
 
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "ListaMensagemRetorno") > 0, False, True)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "ListaMensagemRetorno") = 0
 
         GoTo final
 
@@ -2202,7 +2192,7 @@ bloco_Manaus:
             Exit Function
         End Try
 
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "ListaMensagemRetorno") > 0, False, True)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "ListaMensagemRetorno") = 0
 
         GoTo final
 
@@ -2227,7 +2217,7 @@ bloco_VilaVelha:
             Exit Function
         End Try
 
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "ListaMensagemRetorno") > 0, False, True)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "ListaMensagemRetorno") = 0
 
         GoTo final
 
@@ -2254,7 +2244,7 @@ bloco_SaoJose:
 
         ' This test is inverted. Only the exact self-closing <ListaMensagemRetorno/> counts as
         ' accepted.
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "<ListaMensagemRetorno/>") > 0, True, False)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "<ListaMensagemRetorno/>") > 0
 
         GoTo final
 bloco_Curitiba:
@@ -2296,7 +2286,7 @@ bloco_Curitiba:
             Exit Function
         End Try
 
-        EnviaWsArquivoNfe = IIf(InStr(XmlRetorno, "ListaMensagemRetorno") > 0, False, True)
+        EnviaWsArquivoNfe = InStr(XmlRetorno, "ListaMensagemRetorno") = 0
 
         GoTo final
 
